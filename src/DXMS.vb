@@ -235,7 +235,9 @@ Public Class DXMS
         mt = Val(ComboBox5.Text)
     End Sub
     Private Sub Update_sequences() Handles Button2.Click
-        TextBox9.Text = UCase(TextBox9.Text)
+        ' A line typed under Mono ends in vbLf alone; every line is made to end in vbCrLf, the line
+        ' end that the header checks below look for.
+        TextBox9.Text = UCase(Replace(Replace(TextBox9.Text, vbCrLf, vbLf), vbLf, vbCrLf))
         Dim sa As String = "ACDEFGHIKLMNPQRSTVWY", s1, s3 As String
 
         s3 = TextBox9.Text
@@ -244,14 +246,14 @@ Public Class DXMS
         ' Normalised text always begins with ">", so the split below finds at least one protein
         ' and nr(1) exists.
         If Not Mid(s3, 1, 1) = ">" Then
-            s1 = ">" + Environment.NewLine
+            s1 = ">" + vbCrLf
         Else
             s1 = ">"
             For ii = i1 + 1 To Len(s3)
                 If Not Mid(s3, ii, 1) = vbCr Then
                     s1 = s1 + Mid(s3, ii, 1)
                 Else
-                    s1 = s1 + Environment.NewLine
+                    s1 = s1 + vbCrLf
                     i1 = ii
                     Exit For
                 End If
@@ -265,12 +267,12 @@ Public Class DXMS
             If InStr(sa, c) > 0 Then s1 = s1 + c
             If c = ">" Then
                 i1 = i
-                s1 = s1 + Environment.NewLine + ">"
+                s1 = s1 + vbCrLf + ">"
                 For ii = i1 + 1 To Len(s3)
                     If Not Mid(s3, ii, 1) = vbCr Then
                         s1 = s1 + Mid(s3, ii, 1)
                     Else
-                        s1 = s1 + Environment.NewLine
+                        s1 = s1 + vbCrLf
                         Exit For
                     End If
                 Next
@@ -296,7 +298,7 @@ Public Class DXMS
                 ReDim Preserve pns(npr)
                 i1 = i
                 For ii = i1 + 1 To Len(s1)
-                    ' The header ends at the vbCr that Environment.NewLine puts into s1.
+                    ' The header ends at the vbCr of the vbCrLf written into s1.
                     If Mid(s1, ii, 1) = vbCr Then Exit For
                 Next
                 i = ii
@@ -386,7 +388,7 @@ Public Class DXMS
         FileOpen(1, filename1, OpenMode.Input)
         Do While Not EOF(1)
             ' LineInput drops the line end, so it is added back for the text box.
-            line = LineInput(1) + Environment.NewLine
+            line = LineInput(1) + vbCrLf
             TextBox9.AppendText(line)
         Loop
         FileClose(1)
