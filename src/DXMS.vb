@@ -378,12 +378,12 @@ Public Class DXMS
         ListBox1.Items.Add("m array is filled")
     End Sub
     Private Sub Load_Sequences(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        TextBox9.Clear()
         Dim ldFile As New OpenFileDialog
         ldFile.InitialDirectory = CurDir()
         ldFile.Multiselect = False
         ldFile.Filter = "txt files (*.txt)|*.txt|All files (*.*)|*.*"
-        ldFile.ShowDialog()
+        If ldFile.ShowDialog() <> DialogResult.OK Then Exit Sub
+        TextBox9.Clear()
         filename1 = ldFile.FileName
         FileOpen(1, filename1, OpenMode.Input)
         Do While Not EOF(1)
@@ -398,7 +398,7 @@ Public Class DXMS
         ldFile.InitialDirectory = CurDir()
         ldFile.Multiselect = False
         ldFile.Filter = "txt files (*.txt)|*.txt|All files (*.*)|*.*"
-        ldFile.ShowDialog()
+        If ldFile.ShowDialog() <> DialogResult.OK Then Exit Sub
         filename2 = ldFile.FileName
         FileOpen(1, filename2, OpenMode.Input)
         ndx = 0
@@ -489,7 +489,7 @@ Public Class DXMS
     End Sub
     Private Function CLS_Condition() As Boolean
         CLS_Condition = False
-        If cls = "all" Then Return True
+        If UCase(cls) = "ALL" Then Return True
         ' A peptide at the protein N-terminus, and any pseudo-protein, passes without a site
         ' residue.
         If seq(j - 1, k) = "-" Then Return True
@@ -515,7 +515,7 @@ Public Class DXMS
         ds1 = False
         ds2 = False
         DS_Condition = False
-        If ds = "all" Then Return True                      'condition for DS=all
+        If UCase(ds) = "ALL" Then Return True               'condition for DS=all
         If k > npr - 3 Then Return True
         ' N side: the preceding residue must be a site or the terminus. C side: the last residue
         ' must be a site or be followed by the terminus.
@@ -533,10 +533,11 @@ Public Class DXMS
         NMDS_Condition = True
         If ComboBox4.SelectedIndex = 5 Then Return True     'condition for NMDS=all
         If nmdss = "all" Then Return True
+        If k > npr - 3 Then Return True
         nnmds = 0                                           'counting number of DS in the peptide
         For i1 = 1 To nds
             ' Counts sites among the first i-1 residues, because the last residue is the cleavage
-            ' itself. Single-residue entries, including the pseudo-proteins, always count 0.
+            ' itself. Single-residue entries always count 0; the pseudo-proteins pass above.
             For x = 1 To i - 1
                 If seq(j - 1 + x, k) = dsa(i1) Then nnmds = nnmds + 1
             Next
@@ -600,7 +601,8 @@ Public Class DXMS
                 re = npr
                 ' After npr + 3, npr-2 and npr-1 are "O" and "n" (dead-ends only), and npr is "i"
                 ' (intra-peptide only). By default r runs from k through all three, so r >= k and
-                ' each protein pair is taken in one order only.
+                ' each protein pair is taken in one order only; within one protein the second
+                ' peptide starts at or after the first, so each peptide pair is taken once too.
                 If CheckBox1.CheckState = CheckState.Checked Then
                     rs = npr - 2
                     re = npr - 1
@@ -622,7 +624,7 @@ Public Class DXMS
                             For r = rs To re
                                 For p = 1 To n
                                     For q = 1 To nr(r) - p + 1
-                                        If mac(p, q, r) Then
+                                        If mac(p, q, r) And (r > k Or q > j Or (q = j And p >= i)) Then
                                             If Math.Abs(m(i, j, k) + m(p, q, r) - cmass) < masst Then
                                                 nm = nm + 1
                                                 Output()

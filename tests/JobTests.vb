@@ -41,6 +41,9 @@ Public Class JobTests
     <Fact>
     Public Sub LoadSequences()
         Using f = Open()
+            Cancel()
+            Click(f, "Button3")
+            Assert.Equal("TRTESTDIKRASSREADYLINKER", Ctl(f, "TextBox9").Text)
             Pick(Save("proteins.fasta", ">A", "vkagrwpek", ">B", "skfdr"))
             Click(f, "Button3")
             Assert.Equal({">A", "vkagrwpek", ">B", "skfdr"}, CType(Ctl(f, "TextBox9"), TextBox).Lines.Take(4))
@@ -70,6 +73,10 @@ Public Class JobTests
             Assert.Equal("2" & vbTab & "686.42  1  686.42011  .2 ppm (-)VKAGR(W)  1  1-5  (-)O(-)  3  1-1", found(1))
             Assert.Equal("3" & vbTab & "1000.00", found(2))
             Assert.Equal("check is completed", found(3))
+            Cancel()
+            Click(f, "Button4")
+            Click(f, "Button1")
+            Assert.Equal(found, Items(f, "ListBox1"))
         End Using
     End Sub
 

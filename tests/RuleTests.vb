@@ -34,15 +34,15 @@ Public Class RuleTests
 
     <Fact>
     Public Sub MissedDigestSites()
-        Dim masses = {"1319.74", "402.26", "1226.69"}
+        Dim masses = {"1319.74", "402.26", "1226.69", "686.42"}
         Using f = Open(JobTests.Proteins)
-            Assert.Equal({1, 2}, Matched(f, masses))
+            Assert.Equal({1, 2, 4}, Matched(f, masses))
             Ctl(f, "CheckBox3").Checked = False
-            Assert.Equal({1}, Matched(f, masses))
+            Assert.Equal({1, 4}, Matched(f, masses))
             Ctl(f, "ComboBox4").SelectedIndex = 0
             Assert.Equal({2}, Matched(f, masses))
             Ctl(f, "ComboBox4").SelectedIndex = 5
-            Assert.Equal({1, 2, 3}, Matched(f, masses))
+            Assert.Equal({1, 2, 3, 4}, Matched(f, masses))
         End Using
     End Sub
 

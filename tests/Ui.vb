@@ -36,6 +36,11 @@ Module Ui
         t.Start()
     End Sub
 
+    ' Cancels the next dialog.
+    Sub Cancel()
+        Answer(Sub(d) d.Controls.OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick())
+    End Sub
+
     ' Types the path into the file dialog's file name box and clicks Open.
     Sub Pick(path As String)
         Answer(Sub(d)
