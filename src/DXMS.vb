@@ -21,7 +21,7 @@ Public Class DXMS
     ''' <summary>
     ''' Monoisotopic masses of H, H2O and H3O, used in every theoretical mass below.
     ''' </summary>
-    Dim H As Object = 1.00783, H2O As Object = 18.01057, H3O As Object = 19.01839
+    Dim H As Double = 1.00783, H2O As Double = 18.01057, H3O As Double = 19.01839
     Dim DXU(5) As Double, DXCde(5) As Double, DXCi(5) As Double, MLde(5) As Double, MLip(5) As Double, MLi(5) As Double
     Dim cDXU, cDXCde, cDXCi, cMLde, cMLip, cMLi As Double
     Dim CL As Integer, CLN As String, d, dd, ddd, res As Double
