@@ -126,9 +126,8 @@ Public Class DXMS
         CLM(4) = 338.97455
         CLM(5) = 652.22885
         CLM(6) = 264.04845
-        ' Negative value equal to -H3O: the linked pair weighs less than the two peptides with
-        ' their waters.
-        CLM(7) = -19.01839
+        ' Negative: the linked pair weighs less than the two peptides with their waters.
+        CLM(7) = -H3O
         CLM(8) = 508.08899
         TextBox12.Text = Str(CLM(CL))
         TextBox1.Text = "0"
