@@ -31,7 +31,7 @@ Public Class DXMS
     Dim mu(), mc(), du(), dcde(), dci() As Double, fsn, lsn As String
     Dim nmdss As String, nmu(), nmc() As Integer
 
-    Private Sub Form1_Load(ByVal eventsender As System.Object, ByVal eventargs As System.EventArgs) Handles MyBase.Load
+    Private Sub DXMS_Load(ByVal eventsender As System.Object, ByVal eventargs As System.EventArgs) Handles MyBase.Load
         TextBox9.AppendText("TRTESTDIKRASSREADYLINKER")
 
         ComboBox1.Items.Add("DSS")
